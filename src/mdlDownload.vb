@@ -1,0 +1,49 @@
+Imports System.Net
+Imports System.IO
+
+Module mdlDownload
+
+    Sub DownloadFile(ByVal httpPath As String, ByVal storePath As String)
+        Dim hwReq As HttpWebRequest
+        Dim hwRes As HttpWebResponse
+        Try
+            hwReq = HttpWebRequest.Create(httpPath)
+            hwRes = hwReq.GetResponse
+        Catch ex As Exception
+            Exit Sub
+        End Try
+        Dim startSize As Double = -1
+        Dim fileSize As Double = hwRes.ContentLength
+        Dim strSaveTo As String = storePath
+        Dim fsOut As New FileStream(strSaveTo, FileMode.Create)
+        Dim watch As New Stopwatch
+        Dim bytesRead As Integer = 0
+        Dim bufferPosition As Integer
+        Dim percentage As Short
+        Dim measuringCounter As Integer = 0
+        Do
+            watch.Start()
+            Dim bytBuffer(4095) As Byte
+            bufferPosition = hwRes.GetResponseStream.Read(bytBuffer, 0, 4096)
+            bytesRead += bufferPosition
+            If fileSize > 0 Then
+                percentage = CShort(((bytesRead * 100.0) / fileSize))
+            End If
+            If bufferPosition = 0 Then
+                Exit Do
+            End If
+            fsOut.Write(bytBuffer, 0, bufferPosition)
+            watch.Stop()
+            measuringCounter += 1
+            If measuringCounter >= 5 Then
+                startSize = (20 * 1 << 10) / (watch.ElapsedMilliseconds / 1000)
+                watch.Reset()
+                measuringCounter = 0
+            End If
+        Loop
+        hwRes.GetResponseStream.Close()
+        fsOut.Close()
+
+    End Sub
+
+End Module
