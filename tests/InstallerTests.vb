@@ -99,7 +99,9 @@ Public Class InstallerTests
         Dim frm As treekspokerinstaller.mainForm = StartAndClick()
         Assert.Equal("Instalace byla přerušena.", frm.Label1.Text)
         Assert.Equal("Opakovat", frm.btnDownload.Text)
-        Assert.Equal(2, RunLog().Length)
+        Dim log As String() = RunLog()
+        Assert.Equal(2, log.Length)
+        Assert.Matches("^tpm\d+\.msi $", log(1))
     End Sub
 
     <Fact>
@@ -119,7 +121,9 @@ Public Class InstallerTests
         frmConf.btnOK.PerformClick()
         Assert.Equal("/data/poker.db", PredefinedDBPath)
         StartAndClick()
-        Assert.DoesNotContain("xnafx40_redist.msi /quiet", RunLog())
+        Dim log As String() = RunLog()
+        Assert.Equal(3, log.Length)
+        Assert.DoesNotContain("xnafx40_redist.msi /quiet", log)
     End Sub
 
     <Fact>
