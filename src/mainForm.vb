@@ -25,19 +25,27 @@ Public Class mainForm
 
     Private Sub StartInstallation()
         If InstallNETFramework4 And Not blnRepairing Then
-            Label4.Text = "Stažení a instalace Microsoft .NET Framework 4 Client profile..."
+            UpdateUI(Sub() Label4.Text = "Stažení a instalace Microsoft .NET Framework 4 Client profile...")
             Dim myNETFXInstall As New NETFXInstall
-            myNETFXInstall.DownloadNETFX()
-            myNETFXInstall.InstallNETFX()
+            Try
+                myNETFXInstall.DownloadNETFX()
+                myNETFXInstall.InstallNETFX()
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+                UpdateUI(AddressOf InstallationFailed)
+                Exit Sub
+            End Try
         End If
         Randomize()
         Dim randomizer As Long = Int(Rnd() * 20000)
         savedFileName = TemporaryDownloadsDestination + "tpm" & randomizer & ".msi"
         whereToSave = savedFileName
-        Label4.Text = "Stahování základních součástí..."
+        UpdateUI(Sub() Label4.Text = "Stahování základních součástí...")
         whereToSave = savedFileName
-        SaveFileDialog1.FileName = ""
-        btnDownload.Enabled = False
+        UpdateUI(Sub()
+                     SaveFileDialog1.FileName = ""
+                     btnDownload.Enabled = False
+                 End Sub)
 
         BackgroundWorker1.RunWorkerAsync()
     End Sub
@@ -54,7 +62,6 @@ Public Class mainForm
     End Sub
 
     Private Sub mainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Control.CheckForIllegalCrossThreadCalls = False
         Label4.Text = ""
         If File.Exists(GetPathForStart) Then
 
@@ -81,6 +88,11 @@ Public Class mainForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, MsgBoxStyle.Critical)
+            UpdateUI(AddressOf InstallationFailed)
+            Exit Sub
+        End If
         Dim trdInstallAndWait As New Threading.Thread(AddressOf InstallAndWait)
         trdInstallAndWait.Start()
     End Sub
@@ -89,7 +101,7 @@ Public Class mainForm
 
         Try
             Dim objProcess As Process
-            Label4.Text = "Konfigurace základních součástí..."
+            UpdateUI(Sub() Label4.Text = "Konfigurace základních součástí...")
             If Not ShowBaseWizard Then
                 objProcess = Process.Start(savedFileName, "/quiet")
             Else
@@ -97,63 +109,81 @@ Public Class mainForm
             End If
 
             objProcess.WaitForExit()
-            btnDownload.Enabled = False
-            Label4.Text = ""
+            UpdateUI(Sub()
+                         btnDownload.Enabled = False
+                         Label4.Text = ""
+                     End Sub)
             If File.Exists(GetPathForStart) Then
 
                 If Not blnRepairing Then
                     If InstallXNA Then
-                        Label4.Text = "Stažení Microsoft XNA Framework 4..."
+                        UpdateUI(Sub() Label4.Text = "Stažení Microsoft XNA Framework 4...")
                         Dim xnaInstall As New XNADownloadInstall
                         xnaInstall.DownloadXNA()
 
-                        Label4.Text = "Instalace Microsoft XNA Framework 4..."
+                        UpdateUI(Sub() Label4.Text = "Instalace Microsoft XNA Framework 4...")
                         xnaInstall.InstallXNA()
 
                     End If
                     If InstallUpdates Then
-                        Label4.Text = "Stažení a instalace aktualizací..."
+                        UpdateUI(Sub() Label4.Text = "Stažení a instalace aktualizací...")
                         Dim updateSysInstall As New Update
                         updateSysInstall.DownloadUpdater()
                     End If
                     If PredefinedDBPath <> "" Then
-                        Label4.Text = "Ukládání konfigurace..."
+                        UpdateUI(Sub() Label4.Text = "Ukládání konfigurace...")
                         My.Computer.Registry.SetValue(HKCU & RegistryPath, "TPDBPath", PredefinedDBPath)
                     End If
                 End If
-                If blnRepairing Then
-                    Label1.Text = "Program je nainstalován a připraven ke spuštění."
-                Else
-                    Label1.Text = "Program byl úspěšně nainstalován. Děkujeme za zájem o náš software. Pro získání platné licence kontaktujte autora na čísle +420 555 000 111. Program obsahuje 30 denní zkušební verzi."
-                    Label4.Text = ""
-                    Button1.Visible = False
-                End If
-                blnInstallFinished = True
+                UpdateUI(Sub()
+                             If blnRepairing Then
+                                 Label1.Text = "Program je nainstalován a připraven ke spuštění."
+                             Else
+                                 Label1.Text = "Program byl úspěšně nainstalován. Děkujeme za zájem o náš software. Pro získání platné licence kontaktujte autora na čísle +420 555 000 111. Program obsahuje 30 denní zkušební verzi."
+                                 Label4.Text = ""
+                                 Button1.Visible = False
+                             End If
+                             blnInstallFinished = True
 
-                btnDownload.Text = "Dokončit"
-                btnDownload.Image = My.Resources.go_arrow_right
-                btnDownload.Enabled = True
-                ProgressBar1.Value = 0
-                ProgressBar1.Style = ProgressBarStyle.Blocks
+                             btnDownload.Text = "Dokončit"
+                             btnDownload.Image = My.Resources.go_arrow_right
+                             btnDownload.Enabled = True
+                             ProgressBar1.Value = 0
+                             ProgressBar1.Style = ProgressBarStyle.Blocks
+                         End Sub)
             Else
-                btnDownload.Enabled = True
-                If blnRepairing Then
-                    Label1.Text = "Program byl odinstalován."
-                    Button1.Visible = False
-                    btnDownload.Text = "Dokončit"
-                Else
-                    Label1.Text = "Instalace byla přerušena."
-                    btnDownload.Text = "Opakovat"
-                    Button1.Enabled = True
-                End If
+                UpdateUI(Sub()
+                             btnDownload.Enabled = True
+                             If blnRepairing Then
+                                 Label1.Text = "Program byl odinstalován."
+                                 Button1.Visible = False
+                                 btnDownload.Text = "Dokončit"
+                             Else
+                                 Label1.Text = "Instalace byla přerušena."
+                                 btnDownload.Text = "Opakovat"
+                                 Button1.Enabled = True
+                             End If
 
-                ProgressBar1.Style = ProgressBarStyle.Blocks
-                ProgressBar1.Value = 0
+                             ProgressBar1.Style = ProgressBarStyle.Blocks
+                             ProgressBar1.Value = 0
+                         End Sub)
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+            UpdateUI(AddressOf InstallationFailed)
         End Try
 
+    End Sub
+
+    Private Sub UpdateUI(ByVal update As MethodInvoker)
+        If IsHandleCreated Then Invoke(update)
+    End Sub
+
+    Private Sub InstallationFailed()
+        Label4.Text = ""
+        btnDownload.Enabled = True
+        Button1.Enabled = True
+        ProgressBar1.Style = ProgressBarStyle.Blocks
     End Sub
 
     Private Function GetPathForStart() As String

@@ -10,7 +10,7 @@ Module mdlDownload
             hwReq = HttpWebRequest.Create(httpPath)
             hwRes = hwReq.GetResponse
         Catch ex As Exception
-            Exit Sub
+            Throw
         End Try
         Dim startSize As Double = -1
         Dim fileSize As Double = hwRes.ContentLength
@@ -21,28 +21,31 @@ Module mdlDownload
         Dim bufferPosition As Integer
         Dim percentage As Short
         Dim measuringCounter As Integer = 0
-        Do
-            watch.Start()
-            Dim bytBuffer(4095) As Byte
-            bufferPosition = hwRes.GetResponseStream.Read(bytBuffer, 0, 4096)
-            bytesRead += bufferPosition
-            If fileSize > 0 Then
-                percentage = CShort(((bytesRead * 100.0) / fileSize))
-            End If
-            If bufferPosition = 0 Then
-                Exit Do
-            End If
-            fsOut.Write(bytBuffer, 0, bufferPosition)
-            watch.Stop()
-            measuringCounter += 1
-            If measuringCounter >= 5 Then
-                startSize = (20 * 1 << 10) / (watch.ElapsedMilliseconds / 1000)
-                watch.Reset()
-                measuringCounter = 0
-            End If
-        Loop
-        hwRes.GetResponseStream.Close()
-        fsOut.Close()
+        Try
+            Do
+                watch.Start()
+                Dim bytBuffer(4095) As Byte
+                bufferPosition = hwRes.GetResponseStream.Read(bytBuffer, 0, 4096)
+                bytesRead += bufferPosition
+                If fileSize > 0 Then
+                    percentage = CShort(((bytesRead * 100.0) / fileSize))
+                End If
+                If bufferPosition = 0 Then
+                    Exit Do
+                End If
+                fsOut.Write(bytBuffer, 0, bufferPosition)
+                watch.Stop()
+                measuringCounter += 1
+                If measuringCounter >= 5 Then
+                    startSize = (20 * 1 << 10) / (watch.ElapsedMilliseconds / 1000)
+                    watch.Reset()
+                    measuringCounter = 0
+                End If
+            Loop
+        Finally
+            hwRes.GetResponseStream.Close()
+            fsOut.Close()
+        End Try
 
     End Sub
 

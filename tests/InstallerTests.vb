@@ -33,9 +33,14 @@ Public Class InstallerTests
 
     Private Function StartAndClick() As treekspokerinstaller.mainForm
         Dim frm As New treekspokerinstaller.mainForm
+        Dim threads As New List(Of Integer)
+        Dim record As EventHandler = Sub() threads.Add(Threading.Thread.CurrentThread.ManagedThreadId)
+        AddHandler frm.Label1.TextChanged, record
+        AddHandler frm.Label4.TextChanged, record
         frm.Show()
         frm.btnDownload.PerformClick()
         WaitFor(Function() frm.ProgressBar1.Style = ProgressBarStyle.Blocks)
+        Assert.All(threads, Sub(id) Assert.Equal(Threading.Thread.CurrentThread.ManagedThreadId, id))
         Return frm
     End Function
 
@@ -105,9 +110,9 @@ Public Class InstallerTests
     End Sub
 
     <Fact>
-    Public Sub DownloadOfMissingFileLeavesNothing()
+    Public Sub DownloadOfMissingFileFailsAndLeavesNothing()
         Dim strTarget As String = Path.Combine(strDir, "missing.msi")
-        treekspokerinstaller.DownloadFile("http://downloads.example/treekspoker/missing.msi", strTarget)
+        Assert.Throws(Of Net.WebException)(Sub() treekspokerinstaller.DownloadFile("http://downloads.example/treekspoker/missing.msi", strTarget))
         Assert.False(File.Exists(strTarget))
     End Sub
 
