@@ -6,12 +6,8 @@ Module mdlDownload
     Sub DownloadFile(ByVal httpPath As String, ByVal storePath As String)
         Dim hwReq As HttpWebRequest
         Dim hwRes As HttpWebResponse
-        Try
-            hwReq = HttpWebRequest.Create(httpPath)
-            hwRes = hwReq.GetResponse
-        Catch ex As Exception
-            Throw
-        End Try
+        hwReq = HttpWebRequest.Create(httpPath)
+        hwRes = hwReq.GetResponse
         Dim startSize As Double = -1
         Dim fileSize As Double = hwRes.ContentLength
         Dim strSaveTo As String = storePath
