@@ -15,20 +15,20 @@ Public Class NETFXInstall
 
     Public Sub InstallNETFX()
 
-        Dim XNAInstallerProcessInfo As New ProcessStartInfo
-        Dim XNAInstallerProcess As Process
+        Dim NETFXInstallerProcessInfo As New ProcessStartInfo
+        Dim NETFXInstallerProcess As Process
 
-        XNAInstallerProcessInfo.FileName = NETFXInstallerFullPath
+        NETFXInstallerProcessInfo.FileName = NETFXInstallerFullPath
 
         If Not My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator) Then
-            XNAInstallerProcessInfo.Verb = "runas"
+            NETFXInstallerProcessInfo.Verb = "runas"
         End If
 
-        XNAInstallerProcessInfo.Arguments = "/passive /norestart"
+        NETFXInstallerProcessInfo.Arguments = "/passive /norestart"
 
 
-        XNAInstallerProcess = Process.Start(XNAInstallerProcessInfo)
-        XNAInstallerProcess.WaitForExit()
+        NETFXInstallerProcess = Process.Start(NETFXInstallerProcessInfo)
+        NETFXInstallerProcess.WaitForExit()
 
         RaiseEvent InstallFinished()
 
