@@ -3,7 +3,7 @@ Public Class Update
 
     Private AppDataTmpPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\treekspokerupdate\"
     Private strUpdaterPath As String = ""
-    Private strHTTPOpdaterPath As String = "http://downloads.example/treekspoker/update/TreeksPoker.Updater.exe"
+    Private strHTTPUpdaterPath As String = "http://downloads.example/treekspoker/update/TreeksPoker.Updater.exe"
 
     Public Sub DownloadUpdater()
 
@@ -19,7 +19,7 @@ Public Class Update
         rndNumber = Int(Rnd() * 10000)
         strUpdaterPath = TemporaryDownloadsDestination + "tpnetu" + CStr(rndNumber) + ".exe"
 
-        DownloadFile(strHTTPOpdaterPath, strUpdaterPath)
+        DownloadFile(strHTTPUpdaterPath, strUpdaterPath)
 
         UpdaterProcessInfo = New ProcessStartInfo
         UpdaterProcessInfo.FileName = strUpdaterPath

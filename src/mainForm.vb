@@ -83,7 +83,7 @@ Public Class mainForm
         End If
     End Sub
 
-    Private Sub Unninstall()
+    Private Sub Uninstall()
 
     End Sub
 
