@@ -41,7 +41,6 @@ Public Class mainForm
         savedFileName = TemporaryDownloadsDestination + "tpm" & randomizer & ".msi"
         whereToSave = savedFileName
         UpdateUI(Sub() Label4.Text = "Stahování základních součástí...")
-        whereToSave = savedFileName
         UpdateUI(Sub()
                      SaveFileDialog1.FileName = ""
                      btnDownload.Enabled = False
@@ -187,8 +186,7 @@ Public Class mainForm
     End Sub
 
     Private Function GetPathForStart() As String
-        Dim itemValue As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Example Vendor", "Path", "")
-        Return itemValue
+        Return My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Example Vendor", "Path", "")
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -10,8 +10,7 @@ Module mdlDownload
         hwRes = hwReq.GetResponse
         Dim startSize As Double = -1
         Dim fileSize As Double = hwRes.ContentLength
-        Dim strSaveTo As String = storePath
-        Dim fsOut As New FileStream(strSaveTo, FileMode.Create)
+        Dim fsOut As New FileStream(storePath, FileMode.Create)
         Dim watch As New Stopwatch
         Dim bytesRead As Integer = 0
         Dim bufferPosition As Integer
