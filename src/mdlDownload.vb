@@ -8,31 +8,31 @@ Module mdlDownload
         Dim hwRes As HttpWebResponse
         hwReq = HttpWebRequest.Create(httpPath)
         hwRes = hwReq.GetResponse
-        Dim startSize As Double = -1
+        Dim downloadSpeed As Double = -1
         Dim fileSize As Double = hwRes.ContentLength
         Dim fsOut As New FileStream(storePath, FileMode.Create)
         Dim watch As New Stopwatch
         Dim bytesRead As Integer = 0
-        Dim bufferPosition As Integer
+        Dim bytesInBuffer As Integer
         Dim percentage As Short
         Dim measuringCounter As Integer = 0
         Try
             Do
                 watch.Start()
                 Dim bytBuffer(4095) As Byte
-                bufferPosition = hwRes.GetResponseStream.Read(bytBuffer, 0, 4096)
-                bytesRead += bufferPosition
+                bytesInBuffer = hwRes.GetResponseStream.Read(bytBuffer, 0, 4096)
+                bytesRead += bytesInBuffer
                 If fileSize > 0 Then
                     percentage = CShort(((bytesRead * 100.0) / fileSize))
                 End If
-                If bufferPosition = 0 Then
+                If bytesInBuffer = 0 Then
                     Exit Do
                 End If
-                fsOut.Write(bytBuffer, 0, bufferPosition)
+                fsOut.Write(bytBuffer, 0, bytesInBuffer)
                 watch.Stop()
                 measuringCounter += 1
                 If measuringCounter >= 5 Then
-                    startSize = (20 * 1 << 10) / (watch.ElapsedMilliseconds / 1000)
+                    downloadSpeed = (20 * 1 << 10) / (watch.ElapsedMilliseconds / 1000)
                     watch.Reset()
                     measuringCounter = 0
                 End If
