@@ -1,6 +1,6 @@
 Public Class XNADownloadInstall
 
-    Private xnadlink As String = "http://downloads.example/treekspoker/download/xna/xnafx40_redist.msi"
+    Private XNADownloadLink As String = "http://downloads.example/treekspoker/download/xna/xnafx40_redist.msi"
     Private AppDataTmpPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\"
     Private XNAInstallerName As String = "xnafx40_redist.msi"
     Private XNAInstallerFullPath As String = TemporaryDownloadsDestination & XNAInstallerName
@@ -8,7 +8,7 @@ Public Class XNADownloadInstall
     Public Event InstallFinished()
 
     Public Sub DownloadXNA()
-        DownloadFile(xnadlink, XNAInstallerFullPath)
+        DownloadFile(XNADownloadLink, XNAInstallerFullPath)
     End Sub
 
     Public Sub InstallXNA()

@@ -2,7 +2,7 @@ Imports System.IO
 
 Public Class mainForm
     Dim whereToSave As String
-    Dim txtDownloadLink As String = "http://downloads.example/treekspoker/download/treekspoker.msi"
+    Dim strDownloadLink As String = "http://downloads.example/treekspoker/download/treekspoker.msi"
     Dim savedFileName As String = ""
     Dim blnRepairing As Boolean = False
     Dim blnInstallFinished As Boolean = False
@@ -50,7 +50,7 @@ Public Class mainForm
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        DownloadFile(txtDownloadLink, whereToSave)
+        DownloadFile(strDownloadLink, whereToSave)
     End Sub
 
     Private Sub mainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
