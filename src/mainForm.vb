@@ -31,8 +31,7 @@ Public Class mainForm
                 myNETFXInstall.DownloadNETFX()
                 myNETFXInstall.InstallNETFX()
             Catch ex As Exception
-                MsgBox(ex.Message, MsgBoxStyle.Critical)
-                UpdateUI(AddressOf InstallationFailed)
+                InstallationFailed(ex)
                 Exit Sub
             End Try
         End If
@@ -88,8 +87,7 @@ Public Class mainForm
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If e.Error IsNot Nothing Then
-            MsgBox(e.Error.Message, MsgBoxStyle.Critical)
-            UpdateUI(AddressOf InstallationFailed)
+            InstallationFailed(e.Error)
             Exit Sub
         End If
         Dim trdInstallAndWait As New Threading.Thread(AddressOf InstallAndWait)
@@ -168,8 +166,7 @@ Public Class mainForm
                          End Sub)
             End If
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical)
-            UpdateUI(AddressOf InstallationFailed)
+            InstallationFailed(ex)
         End Try
 
     End Sub
@@ -178,11 +175,14 @@ Public Class mainForm
         If IsHandleCreated Then Invoke(update)
     End Sub
 
-    Private Sub InstallationFailed()
-        Label4.Text = ""
-        btnDownload.Enabled = True
-        Button1.Enabled = True
-        ProgressBar1.Style = ProgressBarStyle.Blocks
+    Private Sub InstallationFailed(ByVal ex As Exception)
+        MsgBox(ex.Message, MsgBoxStyle.Critical)
+        UpdateUI(Sub()
+                     Label4.Text = ""
+                     btnDownload.Enabled = True
+                     Button1.Enabled = True
+                     ProgressBar1.Style = ProgressBarStyle.Blocks
+                 End Sub)
     End Sub
 
     Private Function GetPathForStart() As String
