@@ -39,8 +39,8 @@ Public Class mainForm
         Dim randomizer As Long = Int(Rnd() * 20000)
         savedFileName = TemporaryDownloadsDestination + "tpm" & randomizer & ".msi"
         whereToSave = savedFileName
-        UpdateUI(Sub() Label4.Text = "Stahování základních součástí...")
         UpdateUI(Sub()
+                     Label4.Text = "Stahování základních součástí..."
                      SaveFileDialog1.FileName = ""
                      btnDownload.Enabled = False
                  End Sub)
